@@ -323,7 +323,7 @@ Public Class Form1
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
-        MsgBox("The Weather will update every 30 minutes." & vbCr & "Time till next update is: " & minuteCounter & " minutes , " & i & "seconds.", MsgBoxStyle.Information, "Help:")
+        MsgBox("The Weather will update every 30 minutes." & vbCr & "Time till next update is: " & minuteCounter - 1 & " minutes , " & i & "seconds.", MsgBoxStyle.Information, "Help:")
 
 
     End Sub
