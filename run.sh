@@ -9,7 +9,8 @@ fi
 if [ "${1:-}" = test ]; then
   dotnet build tests
   runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3" -path '*net48/xunit.console.exe')
-  xvfb-run -a mono "$runner" tests/bin/Debug/net48/Tests.dll -parallel none
+  # The settings test saves My.Settings: keep that out of the user's own.
+  XDG_DATA_HOME=$(mktemp -d) xvfb-run -a mono "$runner" tests/bin/Debug/net48/Tests.dll -parallel none -noshadow
 else
   dotnet build src
   dotnet build stubs/WeatherService

@@ -182,6 +182,8 @@ Public Class Form1
         Dim receiveStream As Stream = myHttpWebResponse.GetResponseStream()
         Dim readStream As New StreamReader(receiveStream)
         Dim st As String = readStream.ReadToEnd
+        ' Mono keeps the connection until the response is closed, and allows two at a time.
+        myHttpWebResponse.Close()
 
         Dim jsonStr As String
 
