@@ -41,6 +41,14 @@ Public Class WeatherWindowTests
             .wind_mph = 7.5, .wind_dir = "E", .wind_degrees = windDegrees, .relative_humidity = "40%", .pressure_in = "29.90", .icon = "clear"}
     End Function
 
+    Function ShowWindow(location As String, observations As Dictionary(Of String, Object)) As Form1
+        Service.Serve(observations)
+        Settings.locationstring = location
+        Dim window As New Form1
+        window.Show()
+        Return window
+    End Function
+
     Shared Sub Tick(window As Form1, times As Integer)
         Dim timer1Tick As MethodInfo = GetType(Form1).GetMethod("Timer1_Tick", BindingFlags.NonPublic Or BindingFlags.Instance)
         For n As Integer = 1 To times
@@ -50,10 +58,7 @@ Public Class WeatherWindowTests
 
     <Fact>
     Sub WindowShowsTheObservationOfTheSetLocation()
-        Service.Serve(New Dictionary(Of String, Object) From {{"TS/Testville", Observation("Testville", "Clear", 21.5, 90)}})
-        Settings.locationstring = "TS/Testville"
-        Using window As New Form1
-            window.Show()
+        Using window As Form1 = ShowWindow("TS/Testville", New Dictionary(Of String, Object) From {{"TS/Testville", Observation("Testville", "Clear", 21.5, 90)}})
             Assert.Equal("21.5", window.lblTempMain.Text)
             Assert.Equal("Spd: 7.5.mph", window.lblWindSpeed.Text)
             Assert.Equal("Dir: E", window.lblWindDir.Text)
@@ -66,10 +71,7 @@ Public Class WeatherWindowTests
 
     <Fact>
     Sub WindowFetchesAgainAfterThirtyMinutesAndKeepsItsValuesOnAnError()
-        Service.Serve(New Dictionary(Of String, Object) From {{"TS/Testville", Observation("Testville", "Clear", 21.5, 90)}})
-        Settings.locationstring = "TS/Testville"
-        Using window As New Form1
-            window.Show()
+        Using window As Form1 = ShowWindow("TS/Testville", New Dictionary(Of String, Object) From {{"TS/Testville", Observation("Testville", "Clear", 21.5, 90)}})
             window.Timer1.Stop()
             Service.Serve(New Dictionary(Of String, Object) From {{"TS/Testville", Observation("Testville", "Rain", 3.5, 270)}})
             Tick(window, 30 * 60 - 1)
@@ -89,13 +91,10 @@ Public Class WeatherWindowTests
 
     <Fact>
     Sub SettingsFormSavesTheSettingsThatTheNextWindowUses()
-        Service.Serve(New Dictionary(Of String, Object) From {{"TS/Testville", Observation("Testville", "Clear", 21.5, 90)}, {"TS/Otherton", Observation("Otherton", "Fog", 8.0, 0)}})
         Settings.apikey = "first key"
-        Settings.locationstring = "TS/Testville"
-        Using window As New Form1
-            window.Show()
+        Using window As Form1 = ShowWindow("TS/Testville", New Dictionary(Of String, Object) From {{"TS/Testville", Observation("Testville", "Clear", 21.5, 90)}, {"TS/Otherton", Observation("Otherton", "Fog", 8.0, 0)}})
             window.Button2.PerformClick()
-            Dim settingsForm As WindowsApplication1.Form2 = Application.OpenForms.OfType(Of WindowsApplication1.Form2).Single()
+            Dim settingsForm As Form2 = Application.OpenForms.OfType(Of Form2).Single()
             Assert.Equal("first key", settingsForm.txtApiKey.Text)
             Assert.Equal("TS/Testville", settingsForm.txtLocation.Text)
             settingsForm.txtApiKey.Text = "second key"
