@@ -166,8 +166,12 @@ Public Class Form1
         ' GetWeather must run before UpdateLabels, which reads the fields it fills. Both run on
         ' the UI thread, here and in Timer1_Tick, so the window stops responding until the service
         ' and the icon download answer.
-        GetWeather(_ApiKey)
-        UpdateLabels()
+        Try
+            GetWeather(_ApiKey)
+            UpdateLabels()
+        Catch ex As Exception
+            ' No weather to show: the labels keep what they show until the next refresh.
+        End Try
 
     End Sub
 
@@ -199,8 +203,8 @@ Public Class Form1
             'Location
             LocationFullName = o.SelectToken("current_observation").SelectToken("display_location").SelectToken("full")
             ' If current_observation or display_location is missing, SelectToken returns Nothing
-            ' and the next call throws. The Catch discards that exception, so the remaining fields
-            ' keep their previous values, or Nothing on the first run.
+            ' and the next call throws. The Catch passes that exception on to the caller, so the
+            ' remaining fields keep their previous values and UpdateLabels does not run.
             City = o.SelectToken("current_observation").SelectToken("display_location").SelectToken("city")
             State = o.SelectToken("current_observation").SelectToken("display_location").SelectToken("state")
 
@@ -275,6 +279,7 @@ Public Class Form1
 
         Catch ex As Exception
             'Error getting weather info 
+            Throw
 
 
         End Try
@@ -308,9 +313,12 @@ Public Class Form1
         client = New WebClient()
 
         ' Leave the MemoryStream open. An Image made by Image.FromStream needs its stream for as
-        ' long as the image is used, and pbIcon keeps this one until the next refresh.
+        ' long as the image is used, and pbIcon keeps this one until the next refresh disposes it.
         Dim bmp As Bitmap = Image.FromStream(New MemoryStream(client.DownloadData(url)))
+        client.Dispose()
+        Dim oldIcon As Image = pbIcon.Image
         pbIcon.Image = bmp
+        If oldIcon IsNot Nothing Then oldIcon.Dispose()
 
 
     End Sub
@@ -347,8 +355,12 @@ Public Class Form1
             minuteCounter = minuteCounter - 1
             If minuteCounter <= 0 Then
                 minuteCounter = 30
-                GetWeather(_ApiKey)
-                UpdateLabels()
+                Try
+                    GetWeather(_ApiKey)
+                    UpdateLabels()
+                Catch ex As Exception
+                    ' The service can't be reached or has no weather: keep the last values.
+                End Try
             End If
 
         End If

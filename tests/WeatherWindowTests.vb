@@ -57,7 +57,7 @@ Public Class WeatherWindowTests
     End Sub
 
     <Fact>
-    Sub WindowShowsTheObservationOfTheSetLocation()
+    Sub WindowShowsTheObservationOfTheSetLocationAndOpensWithoutOne()
         Using window As Form1 = ShowWindow("TS/Testville", New Dictionary(Of String, Object) From {{"TS/Testville", Observation("Testville", "Clear", 21.5, 90)}})
             Assert.Equal("21.5", window.lblTempMain.Text)
             Assert.Equal("Spd: 7.5.mph", window.lblWindSpeed.Text)
@@ -67,10 +67,20 @@ Public Class WeatherWindowTests
             Assert.Equal(90.0F, window.WindSock_A1.Angle)
             Assert.Equal(New Size(48, 48), window.pbIcon.Image.Size)
         End Using
+
+        ' The program's start hands an exception in Form1_Load to Application.ThreadException.
+        Dim loadError As Exception = Nothing
+        Dim onError As Threading.ThreadExceptionEventHandler = Sub(sender, e) loadError = e.Exception
+        AddHandler Application.ThreadException, onError
+        Using window As Form1 = ShowWindow("TS/Nowhere", New Dictionary(Of String, Object))
+            Assert.Equal("Dir:", window.lblWindDir.Text)
+        End Using
+        RemoveHandler Application.ThreadException, onError
+        Assert.Null(loadError)
     End Sub
 
     <Fact>
-    Sub WindowFetchesAgainAfterThirtyMinutesAndKeepsItsValuesOnAnError()
+    Sub WindowFetchesAgainAfterThirtyMinutesAndKeepsItsValuesOnAnErrorOrWithoutNetwork()
         Using window As Form1 = ShowWindow("TS/Testville", New Dictionary(Of String, Object) From {{"TS/Testville", Observation("Testville", "Clear", 21.5, 90)}})
             window.Timer1.Stop()
             Service.Serve(New Dictionary(Of String, Object) From {{"TS/Testville", Observation("Testville", "Rain", 3.5, 270)}})
@@ -86,6 +96,15 @@ Public Class WeatherWindowTests
             Tick(window, 30 * 60)
             Assert.Equal("3.5", window.lblTempMain.Text)
             Assert.Equal("Dir: E", window.lblWindDir.Text)
+
+            Dim stubProxy As IWebProxy = WebRequest.DefaultWebProxy
+            WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:1")
+            Try
+                Tick(window, 30 * 60)
+            Finally
+                WebRequest.DefaultWebProxy = stubProxy
+            End Try
+            Assert.Equal("3.5", window.lblTempMain.Text)
         End Using
     End Sub
 
