@@ -1,7 +1,7 @@
 Namespace My
 
     'The user's settings of Tiny Weather: the service key and the location that goes after /q/ in
-    'the service's address. Their defaults stand in App.config; Form2 changes and saves them.
+    'the service's address. Their defaults stand in the attributes below; Form2 changes and saves them.
     <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()> _
     Partial Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
