@@ -10,11 +10,11 @@ Public Class Form1
     Dim deg As String = Chr(176)
     Dim iconKey As String = ""
     ''' <summary>
-    ''' minuteCounter counts whole minutes and i counts seconds within the current minute.
+    ''' minuteCounter counts whole minutes and secondCounter counts seconds within the current minute.
     ''' Timer1_Tick is their only writer and fires once per second (Interval 1000).
     ''' </summary>
     Dim minuteCounter As Integer = 30
-    Dim i As Integer = 60
+    Dim secondCounter As Integer = 60
     Dim str As String = ""
     Dim tmp_locationstr As String
     Dim _ApiKey As String
@@ -333,25 +333,25 @@ Public Class Form1
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
-        MsgBox("The Weather will update every 30 minutes." & vbCr & "Time till next update is: " & minuteCounter - 1 & " minutes , " & i & "seconds.", MsgBoxStyle.Information, "Help:")
+        MsgBox("The Weather will update every 30 minutes." & vbCr & "Time till next update is: " & minuteCounter - 1 & " minutes , " & secondCounter & "seconds.", MsgBoxStyle.Information, "Help:")
 
 
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
 
-        i = i - 1
+        secondCounter = secondCounter - 1
 
 
-        ' The title shows the raw counters after each tick, i first and then minuteCounter, along
+        ' The title shows the raw counters after each tick, secondCounter first and then minuteCounter, along
         ' with the description and city from the last successful fetch.
-        Text = "Tiny Weather:  " & WeatherDescription & " - " & City & "    " & i & "  " & minuteCounter
+        Text = "Tiny Weather:  " & WeatherDescription & " - " & City & "    " & secondCounter & "  " & minuteCounter
 
-        ' Seconds until the next fetch = (minuteCounter - 1) * 60 + i. At start, 30 and 60 give 29
+        ' Seconds until the next fetch = (minuteCounter - 1) * 60 + secondCounter. At start, 30 and 60 give 29
         ' * 60 + 60 = 1800, which is 30 minutes of one-second ticks. minuteCounter stays within 1
         ' to 30, so the second condition always holds.
-        If i = 0 AndAlso minuteCounter <= 30 Then
-            i = 60
+        If secondCounter = 0 AndAlso minuteCounter <= 30 Then
+            secondCounter = 60
             minuteCounter = minuteCounter - 1
             If minuteCounter <= 0 Then
                 minuteCounter = 30
