@@ -25,7 +25,7 @@ Partial Class Form1
         Me.components = New System.ComponentModel.Container()
         Me.pbIcon = New System.Windows.Forms.PictureBox()
         Me.lblTempMain = New System.Windows.Forms.Label()
-        Me.lclTempUnit = New System.Windows.Forms.Label()
+        Me.lblTempUnit = New System.Windows.Forms.Label()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.lblHumidity = New System.Windows.Forms.Label()
@@ -56,15 +56,15 @@ Partial Class Form1
         Me.lblTempMain.TabIndex = 1
         Me.lblTempMain.Text = "24"
         '
-        'lclTempUnit
+        'lblTempUnit
         '
-        Me.lclTempUnit.AutoSize = True
-        Me.lclTempUnit.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lclTempUnit.Location = New System.Drawing.Point(66, 9)
-        Me.lclTempUnit.Name = "lclTempUnit"
-        Me.lclTempUnit.Size = New System.Drawing.Size(14, 16)
-        Me.lclTempUnit.TabIndex = 2
-        Me.lclTempUnit.Text = "c"
+        Me.lblTempUnit.AutoSize = True
+        Me.lblTempUnit.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblTempUnit.Location = New System.Drawing.Point(66, 9)
+        Me.lblTempUnit.Name = "lblTempUnit"
+        Me.lblTempUnit.Size = New System.Drawing.Size(14, 16)
+        Me.lblTempUnit.TabIndex = 2
+        Me.lblTempUnit.Text = "c"
         '
         'Button1
         '
@@ -163,7 +163,7 @@ Partial Class Form1
         Me.Controls.Add(Me.lblHumidity)
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.lclTempUnit)
+        Me.Controls.Add(Me.lblTempUnit)
         Me.Controls.Add(Me.lblTempMain)
         Me.Controls.Add(Me.pbIcon)
         Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -177,7 +177,7 @@ Partial Class Form1
     End Sub
     Friend WithEvents pbIcon As System.Windows.Forms.PictureBox
     Friend WithEvents lblTempMain As System.Windows.Forms.Label
-    Friend WithEvents lclTempUnit As System.Windows.Forms.Label
+    Friend WithEvents lblTempUnit As System.Windows.Forms.Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents lblHumidity As System.Windows.Forms.Label

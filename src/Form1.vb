@@ -156,7 +156,7 @@ Public Class Form1
 
         Timer1.Start()
 
-        lclTempUnit.Text = deg & "c"
+        lblTempUnit.Text = deg & "c"
 
         ' The key and location are read only here, so a changed setting takes effect the next time
         ' the form loads.
@@ -294,7 +294,7 @@ Public Class Form1
     ''' </summary>
     Sub UpdateLabels()
 
-        ' This shows Celsius because lclTempUnit is fixed to deg & "c" in Form1_Load. Switching to
+        ' This shows Celsius because lblTempUnit is fixed to deg & "c" in Form1_Load. Switching to
         ' Temp_F needs that label changed too.
         lblTempMain.Text = Temp_C.ToString
 
