@@ -16,7 +16,7 @@ Public Class Form1
     Dim minuteCounter As Integer = 30
     Dim secondCounter As Integer = 60
     Dim str As String = ""
-    Dim tmp_locationstr As String
+    Dim _LocationString As String
     Dim _ApiKey As String
 
 
@@ -161,7 +161,7 @@ Public Class Form1
         ' The key and location are read only here, so a changed setting takes effect the next time
         ' the form loads.
         _ApiKey = My.Settings.apikey
-        tmp_locationstr = My.Settings.locationstring
+        _LocationString = My.Settings.locationstring
 
         ' GetWeather must run before UpdateLabels, which reads the fields it fills. Both run on
         ' the UI thread, here and in Timer1_Tick, so the window stops responding until the service
@@ -177,9 +177,9 @@ Public Class Form1
 
     Sub GetWeather(key As String)
 
-        ' tmp_locationstr is inserted unescaped as the path segment after /q/, so it must already
+        ' _LocationString is inserted unescaped as the path segment after /q/, so it must already
         ' be in the form the service accepts there.
-        Dim myHttpWebRequest As HttpWebRequest = CType(System.Net.WebRequest.Create("http://api.wunderground.com/api/" & key & "/conditions/q/" & tmp_locationstr & ".json"), HttpWebRequest)
+        Dim myHttpWebRequest As HttpWebRequest = CType(System.Net.WebRequest.Create("http://api.wunderground.com/api/" & key & "/conditions/q/" & _LocationString & ".json"), HttpWebRequest)
 
         Dim myHttpWebResponse As HttpWebResponse = CType(myHttpWebRequest.GetResponse(), HttpWebResponse)
 
