@@ -185,13 +185,9 @@ Public Class Form1
 
         Dim receiveStream As Stream = myHttpWebResponse.GetResponseStream()
         Dim readStream As New StreamReader(receiveStream)
-        Dim st As String = readStream.ReadToEnd
+        Dim jsonStr As String = readStream.ReadToEnd
         ' Mono keeps the connection until the response is closed, and allows two at a time.
         myHttpWebResponse.Close()
-
-        Dim jsonStr As String
-
-        jsonStr = st
 
         ' The request above and this parse are outside the Try. A network error, an error status
         ' from GetResponse or invalid JSON therefore goes up to Form1_Load or Timer1_Tick.
